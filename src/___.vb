@@ -109,17 +109,17 @@ Public Class 抽選会
                 While (n <= 6)
 
                     For m = startnum To endnum
-                        ' For range 1000 to 2000 and m = 1500, l = Int(4.5) = 4, and the delay
-                        ' grows across the range.
-                        Dim l = Int(((m) / (endnum - startnum)) * 3)
+                        ' For range 1000 to 2000 and m = 1500, l = Int(1.5) = 1, and the delay
+                        ' grows across the range from l = 0 at startnum to l = 3 at endnum.
+                        Dim l = Int(((m - startnum) / (endnum - startnum)) * 3)
                         result2(m, 10)
                         Threading.Thread.Sleep(((l * n) * (4000 / loopcount)) / 7)
                         System.Windows.Forms.Application.DoEvents()
                     Next
                     n = num + n
                 End While
-                ' Next returns 0 to range−1, so the winner is from startnum to endnum−1.
-                a = r.Next(endnum - startnum)
+                ' Next returns 0 to range, so the winner is from startnum to endnum, both included.
+                a = r.Next(endnum - startnum + 1)
                 For p = startnum To startnum + a
                     result2(p, 10)
                     Threading.Thread.Sleep(((9 * (4000 / loopcount)) / 3))
