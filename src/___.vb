@@ -130,7 +130,6 @@ Public Class 抽選会
 
             flg = 0
             Start.Text = "スタート"
-            Start.Enabled = True
             Reset.Enabled = True
 
             PlaySound(end_snd)
@@ -142,6 +141,7 @@ Public Class 抽選会
                 Application.DoEvents()
             Next
             ResultNumber.Text = Str(startnum + a) + "番様ご当選！"
+            Start.Enabled = True
         Else
             flg = 1
             startnum = Val(StartNumber.Text)
@@ -159,7 +159,7 @@ Public Class 抽選会
             Dim cnt
 
             If flg = 1 Then
-                While (1)
+                While (flg = 1 And Not IsDisposed)
 
                     ' cnt starts as Nothing, which matches Case 0.
                     Select Case cnt
@@ -179,7 +179,8 @@ Public Class 抽選会
                         System.Windows.Forms.Application.DoEvents()
                     Next
                 End While
-
+                ' DoEvents may have taken the quit that closing the window posts.
+                If IsDisposed Then End
             End If
 
 

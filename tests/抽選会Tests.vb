@@ -6,13 +6,15 @@ Public Class 抽選会Tests
         Return CStr(form.Invoke(New Func(Of String)(Function() form.Controls(name).Text)))
     End Function
 
-    Private Shared Sub Click(form As 抽選会, name As String)
-        form.BeginInvoke(New MethodInvoker(AddressOf CType(form.Controls(name), Button).PerformClick))
-    End Sub
+    Private Shared Function Click(form As 抽選会, name As String) As IAsyncResult
+        Return form.BeginInvoke(New MethodInvoker(AddressOf CType(form.Controls(name), Button).PerformClick))
+    End Function
 
     ' 抽選会 in a process of its own, as the program runs it, driven as a user would: types the
     ' range, presses スタート and, where the range is valid, ストップ; "off" turns the sound off first,
-    ' "reset" presses リセット last. Prints the から, まで and result boxes, a line each.
+    ' "reset" presses リセット last; "again" presses スタート again as soon as the numbers land; "close"
+    ' closes the window instead of pressing ストップ. Prints the から, まで and result boxes, a line each.
+    ' Exits with 1 where the スタート click has not returned 10 s later, or the window's thread after "close".
     ' Start_Click does not return while a draw runs: the stop click re-enters it through DoEvents,
     ' so the form runs its message loop on an STA thread of its own and the clicks are posted to it.
     ' (In the test host itself, Mono's first XOpenDisplay now and then fails.)
@@ -35,9 +37,16 @@ Public Class 抽選会Tests
                                           CType(form.Controls("sound"), CheckBox).Checked = Not args.Contains("off")
                                           AddHandler form.Controls("ResultNumber").TextChanged,
                                               Sub(sender, e) If CType(sender, Control).Text.EndsWith("番様ご当選！") Then announced.Set()
+                                          AddHandler form.Controls("Start").TextChanged,
+                                              Sub(sender, e) If args.Contains("again") AndAlso CType(sender, Control).Text = "スタート" Then Click(form, "Start")
                                       End Sub))
-        Click(form, "Start")
+        Dim spin = Click(form, "Start")
         Thread.Sleep(1500)
+        If args.Contains("close") Then
+            form.BeginInvoke(New MethodInvoker(AddressOf form.Close))
+            If Not ui.Join(10000) Then Environment.ExitCode = 1
+            Return
+        End If
         If TextOf(form, "ResultNumber") <> "値が不正です" Then
             Click(form, "Start")
             announced.WaitOne(TimeSpan.FromSeconds(45))
@@ -50,6 +59,7 @@ Public Class 抽選会Tests
         For Each name In {"StartNumber", "EndNumber", "ResultNumber"}
             Console.WriteLine(TextOf(form, name))
         Next
+        If Not spin.AsyncWaitHandle.WaitOne(10000) Then Environment.ExitCode = 1
     End Sub
 
     Private Shared Function Run(workingFolder As String, ParamArray args As String()) As Process
@@ -58,8 +68,10 @@ Public Class 抽選会Tests
     End Function
 
     Private Shared Function Boxes(form As Process) As String()
+        If Not form.WaitForExit(120000) Then form.Kill()
         Dim lines = form.StandardOutput.ReadToEnd().Split({vbCrLf, vbLf}, StringSplitOptions.None)
         Assert.True(lines.Length > 3, "the form's process ended before it printed its boxes")
+        Assert.True(form.ExitCode = 0, "the スタート click still ran 10 s after its draw")
         Return lines.Take(3).ToArray()
     End Function
 
@@ -74,10 +86,12 @@ Public Class 抽選会Tests
     <Fact>
     Public Sub DrawLandsOnEveryNumberOfTheRangeWithinSeconds()
         Dim wrong = Run(Folder, "1001", "1000")
-        ' Twelve draws of 1000 から 1001 まで at once, with the sound on: the last number wins in one
-        ' of them but for a chance of 1 in 4096.
-        Dim draws = Enumerable.Range(0, 12).Select(Function(i) Run(Folder, "1000", "1001")).ToList()
+        Dim closed = Run(Folder, "1000", "1001", "close")
+        ' Twelve draws of 1000 から 1001 まで at once, with the sound on and スタート pressed again as
+        ' the numbers land: the last number wins in one of them but for a chance of 1 in 4096.
+        Dim draws = Enumerable.Range(0, 12).Select(Function(i) Run(Folder, "1000", "1001", "again")).ToList()
         Assert.Equal("値が不正です", Boxes(wrong)(2))
+        Assert.True(closed.WaitForExit(60000) AndAlso closed.ExitCode = 0, "the program ran on after its window closed")
         Dim winners = draws.Select(AddressOf Winner).ToList()
         Assert.All(winners, Sub(n) Assert.InRange(n, 1000, 1001))
         Assert.Contains(1001, winners)
