@@ -81,11 +81,11 @@ Public Class 抽選会
         title1 = "drumroll4.wav"
         title2 = "drumroll2.wav"
         end_snd = "drumroll5.wav"
-        If Val(StartNumber.Text) = 0 And Val(EndNumber.Text) = 0 Then
+        If flg = 0 And Val(StartNumber.Text) = 0 And Val(EndNumber.Text) = 0 Then
             ResultNumber.Text = "値が不正です"
             Exit Sub
         End If
-        If Val(StartNumber.Text) >= Val(EndNumber.Text) Then
+        If flg = 0 And Val(StartNumber.Text) >= Val(EndNumber.Text) Then
             ResultNumber.Text = "値が不正です"
             Exit Sub
         End If
