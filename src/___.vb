@@ -8,9 +8,9 @@ Public Class 抽選会
 
     Private Sub PlaySound(ByVal FileName As String)
 
-        If sound.Checked Then
+        If Not player Is Nothing Then StopSound()
 
-            If Not player Is Nothing Then StopSound()
+        If sound.Checked Then
 
             player = New SoundPlayer(FileName)
             player.Play()
@@ -34,14 +34,10 @@ Public Class 抽選会
 
     Private Sub StopSound()
 
-        If sound.Checked Then
-
-            If Not player Is Nothing Then
-                player.Stop()
-                player.Dispose()
-                player = Nothing
-            End If
-
+        If Not player Is Nothing Then
+            player.Stop()
+            player.Dispose()
+            player = Nothing
         End If
 
     End Sub
