@@ -191,7 +191,7 @@ Public Class 抽選会
             ResultNumber.Text = ""
         End If
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Quit.Click
+    Private Sub Quit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Quit.Click
         End
     End Sub
 End Class
