@@ -54,14 +54,14 @@ Public Class 抽選会
     Private Sub result(ByVal a As Long)
         ' Only every tenth number is shown while spinning.
         If a Mod 10 = 0 Then
-            ResultNumber.Text = Val(a)
+            ResultNumber.Text = a
         End If
     End Sub
     Private Sub result2(ByVal a As Long, ByVal b As Integer)
         If b >= 4 Then
-            ResultNumber.Text = Val(a)
+            ResultNumber.Text = a
         ElseIf a Mod 10 = 0 Then
-            ResultNumber.Text = Val(a)
+            ResultNumber.Text = a
         End If
     End Sub
     Dim loopcount = 0
@@ -101,7 +101,7 @@ Public Class 抽選会
                 Next
                 Dim n As Integer = 1
                 ' num is 3 or 4, so n goes 1→4→7 or 1→5→9, which always gives two slowing passes.
-                Dim num As Integer = 3 + CInt(Int(r.Next(2)))
+                Dim num As Integer = 3 + r.Next(2)
                 While (n <= 6)
 
                     For m = startnum To endnum
